@@ -193,8 +193,6 @@ Public Class frmFM302_Control
         Catch
         End Try
 
-        ' Min mode shows the stored maximum and Max mode the stored minimum. NewMaximum,
-        ' NewMinimum and WriteLineToLog use the same pairing, so keep them in step.
         Select Case FM302.Mode
             Case ModeState.Absolute
                 lblRefMinMaxCaption.Text = String.Empty
@@ -202,12 +200,12 @@ Public Class frmFM302_Control
             Case ModeState.Relative
                 lblRefMinMaxCaption.Text = "ref"
                 lblRefMinMaxValue.Text = FM302.Reference.Value & " " & FM302.Reference.Unit
-            Case ModeState.Min
-                lblRefMinMaxCaption.Text = "max"
-                lblRefMinMaxValue.Text = FM302.Maximum.Value & " " & FM302.Maximum.Unit
-            Case ModeState.Max
+            Case ModeState.Minimum
                 lblRefMinMaxCaption.Text = "min"
                 lblRefMinMaxValue.Text = FM302.Minimum.Value & " " & FM302.Minimum.Unit
+            Case ModeState.Maximum
+                lblRefMinMaxCaption.Text = "max"
+                lblRefMinMaxValue.Text = FM302.Maximum.Value & " " & FM302.Maximum.Unit
             Case ModeState.AbsMax
                 lblRefMinMaxCaption.Text = "|m|"
                 lblRefMinMaxValue.Text = FM302.AbsMax.Value & " " & FM302.AbsMax.Unit
@@ -947,10 +945,10 @@ Public Class frmFM302_Control
             Select Case FM302.Mode
                 Case ModeState.Relative
                     line = line & ", ref, " & FM302.Reference.Value & ", " & FM302.Reference.Unit
-                Case ModeState.Min
-                    line = line & ", max, " & FM302.Maximum.Value & ", " & FM302.Maximum.Unit
-                Case ModeState.Max
+                Case ModeState.Minimum
                     line = line & ", min, " & FM302.Minimum.Value & ", " & FM302.Minimum.Unit
+                Case ModeState.Maximum
+                    line = line & ", max, " & FM302.Maximum.Value & ", " & FM302.Maximum.Unit
             End Select
         End If
         ' Commas must become semicolons before points become commas. In the other order, the new
