@@ -60,7 +60,7 @@ Public Class ConnectionTests
             w.Reading("0.1234 T")
             w.Find(Of RadioButton)("rbLogSingle").Checked = True
             w.Find(Of Button)("btnLogSingle").PerformClick()
-            Dim log As String = w.Member("tempLogFileName")
+            Dim log As String = w.Field("tempLogFileName")
             Assert.True(IO.File.Exists(log))
 
             w.Form.Close()

@@ -44,11 +44,9 @@ Public NotInheritable Class MeterWindow
         Return Form.Controls.Find(name, True)(0)
     End Function
 
-    ''' <summary>A member of the window that is not a control, such as a field or a dialog.</summary>
-    Public Function Member(name As String) As Object
-        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        Dim field = Form.GetType().GetField(name, flags)
-        Return If(field IsNot Nothing, field.GetValue(Form), Form.GetType().GetProperty(name, flags).GetValue(Form))
+    ''' <summary>A private field of the window.</summary>
+    Public Function Field(name As String) As Object
+        Return Form.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Form)
     End Function
 
     ''' <summary>Connects through the window and answers the status request as a meter would.</summary>
