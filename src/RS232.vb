@@ -93,8 +93,8 @@ Public Class RS232
         Dim e As DataReceivedSyncEventArgs = Nothing
 
         Do
-            ' Every exception here is dropped, including the one ReadLine raises when Close is
-            ' called. The loop stops only once IsOpen is False.
+            ' An exception ends the loop, whether from Close or from a port that fails while it
+            ' still reports open, so a failing read is not retried at once forever.
             Try
                 ' ReadLine blocks until the NewLine text arrives and returns the line without
                 ' that terminator.
@@ -106,7 +106,7 @@ Public Class RS232
                 'Send the DataRx subroutine to run in the calling thread. In this case the main GUI thread.
                 asyncOp.Post(onDataReceivedSyncDelegate, e)
             Catch ex As Exception
-
+                Exit Do
             End Try
 
         Loop While SerialPort.IsOpen
