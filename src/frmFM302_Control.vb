@@ -681,9 +681,12 @@ Public Class frmFM302_Control
         ' ports are cleared over successive ticks.
         For Each port As String In cmbPort.Items
             If Not My.Computer.Ports.SerialPortNames.Contains(port) Then
-                ' If the vanished port is the connected one, the device is disconnected and the
-                ' controls are reset first.
-                If FM302.PortName = port Then DisconnectFM302()
+                ' If the vanished port is the connected one, the device is disconnected, the
+                ' controls are reset and continuous logging stops first, as with the button.
+                If FM302.PortName = port Then
+                    DisconnectFM302()
+                    StopContinuousLogging()
+                End If
                 cmbPort.Items.Remove(port)
                 Exit For
             End If
