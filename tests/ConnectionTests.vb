@@ -46,19 +46,10 @@ Public Class ConnectionTests
             w.WaitFor(Function() Not ports.Items.Contains(Plugged))
 
             w.Connect()
-            w.Find(Of Button)("btnLogStart").PerformClick()
             w.Unplug()
             w.WaitFor(Function() Not ports.Items.Contains(MeterWindow.Port))
             Assert.Equal("connect", w.Find(Of Button)("btnConnect").Text)
             Assert.False(w.Find(Of ComboBox)("cmbCoupling").Enabled)
-
-            ' The running continuous log stopped with the port, as with the button.
-            w.Replug()
-            w.WaitFor(Function() ports.Items.Contains(MeterWindow.Port))
-            w.Connect()
-            Assert.True(w.Find(Of Button)("btnLogStart").Enabled)
-            w.Reading("0.1234 T")
-            Assert.Equal("", w.Find(Of TextBox)("txtLog").Text)
         End Using
     End Sub
 

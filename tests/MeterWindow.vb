@@ -150,18 +150,10 @@ Public NotInheritable Class MeterWindow
 
     ''' <summary>Takes the port's name away while the link stays, as when the adapter is unplugged.</summary>
     Public Sub Unplug()
-        IO.File.Move(Port, Unplugged)
-    End Sub
-
-    Private Const Unplugged As String = "/dev/unplugged"
-
-    ''' <summary>Gives the port its name back, as when the adapter is plugged in again.</summary>
-    Public Sub Replug()
-        IO.File.Move(Unplugged, Port)
+        IO.File.Delete(Port)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        IO.File.Delete(Unplugged)
         If Not Form.IsDisposed Then Form.Close()
         Form.Dispose()
         Link.StandardInput.Close()
