@@ -93,8 +93,8 @@ Public Class RS232
         Dim e As DataReceivedSyncEventArgs = Nothing
 
         Do
-            ' An exception ends the loop, whether from Close or from a port that fails while it
-            ' still reports open, so a failing read is not retried at once forever.
+            ' An exception ends the loop: the one ReadLine raises when Close is called, and any
+            ' from a port that fails while it still reports open.
             Try
                 ' ReadLine blocks until the NewLine text arrives and returns the line without
                 ' that terminator.
