@@ -348,7 +348,7 @@ Public Class FM302
 
 	Public ReadOnly Property Units() As Dictionary(Of UnitState, String)
 		Get
-			Return _UnitLIst
+			Return _UnitList
 		End Get
 	End Property
 
@@ -652,7 +652,7 @@ Public Class FM302
 	End Sub
 
 	Private Sub SetNewUnits()
-		_UnitLIst.Clear()
+		_UnitList.Clear()
 		If SerialPort.IsOpen = True And _NoProbe = False Then
 			' Captures the first four digits when they are followed by "827". For "18088271234"
 			' this gives Serial = 1808. With no match, Serial stays 0, so A/cm is not offered.
@@ -660,12 +660,12 @@ Public Class FM302
 			Dim M = RegEx.Match(_Serial)
 			Dim Serial As Integer
 			If M.Success = True Then Serial = CInt(M.Result("$1"))
-			_UnitLIst.Add(UnitState.UnitTesla, "Tesla")
-			_UnitLIst.Add(UnitState.UnitGauss, "Gauss")
-			_UnitLIst.Add(UnitState.UnitOersted, "Oersted")
-			_UnitLIst.Add(UnitState.UnitA_per_m, "A/m")
+			_UnitList.Add(UnitState.UnitTesla, "Tesla")
+			_UnitList.Add(UnitState.UnitGauss, "Gauss")
+			_UnitList.Add(UnitState.UnitOersted, "Oersted")
+			_UnitList.Add(UnitState.UnitA_per_m, "A/m")
 			If Serial >= 1808 And (_Version.Major > 1 Or _Version.Major = 1 And _Version.Minor >= 4) Then
-				_UnitLIst.Add(UnitState.UnitA_per_cm, "A/cm")
+				_UnitList.Add(UnitState.UnitA_per_cm, "A/cm")
 			End If
 		End If
 		RaiseEvent NewUnits(Me, New EventArgs)
@@ -729,7 +729,7 @@ Public Class FM302
 	Private _Zero As Integer
 
 	Private _ModeList As New Dictionary(Of ModeState, String)
-	Private _UnitLIst As New Dictionary(Of UnitState, String)
+	Private _UnitList As New Dictionary(Of UnitState, String)
 
 #End Region ' Private Variables
 
