@@ -1005,7 +1005,7 @@ Public Class frmFM302_Control
     End Sub
 #End Region
 
-    Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles chkShowLimitInOszi.CheckedChanged
+    Private Sub chkShowLimitInOszi_CheckedChanged(sender As Object, e As EventArgs) Handles chkShowLimitInOszi.CheckedChanged
         Try
             OsziChart.Series("UpperLimit").Enabled = chkShowLimitInOszi.Checked
             OsziChart.Series("LowerLimit").Enabled = chkShowLimitInOszi.Checked
