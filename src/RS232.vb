@@ -98,11 +98,11 @@ Public Class RS232
             Try
                 ' ReadLine blocks until the NewLine text arrives and returns the line without
                 ' that terminator.
-                Dim ReceiveData As String = SerialPort.ReadLine
+                Dim ReceivedLine As String = SerialPort.ReadLine
 
                 ' A new args object is made for each line, so every queued post keeps its own
                 ' string.
-                e = New DataReceivedSyncEventArgs(ReceiveData)
+                e = New DataReceivedSyncEventArgs(ReceivedLine)
                 'Send the DataRx subroutine to run in the calling thread. In this case the main GUI thread.
                 asyncOp.Post(onDataReceivedSyncDelegate, e)
             Catch ex As Exception
