@@ -93,12 +93,15 @@ Public Class RS232
         Dim e As DataReceivedSyncEventArgs = Nothing
 
         Do
-            ' An exception ends the loop: the one ReadLine raises when Close is called, and any
-            ' from a port that fails while it still reports open.
+            ' An exception ends the loop: the one ReadLine raises when Close is called, any from
+            ' a port that fails while it still reports open, and the one BytesToRead raises at end
+            ' of file.
             Try
                 ' ReadLine blocks until the NewLine text arrives and returns the line without
-                ' that terminator.
+                ' that terminator. When the far end hangs up, it returns "" at once instead; a
+                ' blank line also reads as "", but only a hung-up line makes BytesToRead fail.
                 Dim ReceivedLine As String = SerialPort.ReadLine
+                If ReceivedLine = "" Then Dim Pending As Integer = SerialPort.BytesToRead
 
                 ' A new args object is made for each line, so every queued post keeps its own
                 ' string.
