@@ -51,6 +51,14 @@ Public Class ConnectionTests
             Assert.Equal("connect", w.Find(Of Button)("btnConnect").Text)
             Assert.False(w.Find(Of ComboBox)("cmbCoupling").Enabled)
         End Using
+        Using w As New MeterWindow
+            w.Connect()
+            w.HangUp()
+            Dim hungUp As Date = Now
+            w.WaitFor(Function() Not w.Find(Of ComboBox)("cmbPort").Items.Contains(MeterWindow.Port))
+            Assert.True(Now < hungUp.AddSeconds(5), "the window stopped answering when the line hung up")
+            Assert.Equal("connect", w.Find(Of Button)("btnConnect").Text)
+        End Using
     End Sub
 
     <Fact>

@@ -153,6 +153,12 @@ Public NotInheritable Class MeterWindow
         IO.File.Delete(Port)
     End Sub
 
+    ''' <summary>Ends the link's far end, as when the adapter itself is pulled: the line hangs up and the port goes.</summary>
+    Public Sub HangUp()
+        Link.StandardInput.Close()
+        Link.WaitForExit()
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         If Not Form.IsDisposed Then Form.Close()
         Form.Dispose()
